@@ -57,6 +57,7 @@ Module Module1
                     ' StreamWriter(path) creates the file or truncates an existing one, and writes
                     ' UTF-8. The dialog has already asked before overwriting.
                     fstream.Write(fmainform.txthtml.Text)
+                    fmainform.StatusBarPanel2.Text = "Current work is saved"
                 End If
             End With
         Catch theError As Exception
@@ -67,6 +68,5 @@ Module Module1
                 fstream.Close()
             End If
         End Try
-        fmainform.StatusBarPanel2.Text = "Current work is saved"
     End Sub
 End Module

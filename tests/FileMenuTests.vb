@@ -37,4 +37,10 @@ Public Class FileMenuTests
         Assert.Equal("<p>saved</p>", IO.File.ReadAllText(file))
         Assert.Equal("Current work is saved", form.StatusBarPanel2.Text)
     End Sub
+
+    <Fact>
+    Public Sub CancelledSaveLeavesTheStatus()
+        ClickAnswering(form.mnuSave, True)
+        Assert.Equal("", form.StatusBarPanel2.Text)
+    End Sub
 End Class
