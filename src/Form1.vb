@@ -1,6 +1,6 @@
 Public Class Form1
     Inherits Form
-    Friend WithEvents txthtml As New TextBox
+    Friend txthtml As New TextBox
     Friend odlgtextfile As New OpenFileDialog
     Friend sfd1 As New SaveFileDialog
     Friend StatusBarPanel2 As New StatusBarPanel
