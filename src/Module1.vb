@@ -57,6 +57,7 @@ Module Module1
                     ' StreamWriter(path) creates the file or truncates an existing one, and writes
                     ' UTF-8. The dialog has already asked before overwriting.
                     fstream.Write(fmainform.txthtml.Text)
+                    fstream.Close() 'Write the text out before saying it is saved
                     fmainform.StatusBarPanel2.Text = "Current work is saved"
                 End If
             End With
