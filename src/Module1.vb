@@ -1,8 +1,8 @@
 Module Module1
     Public fmainform As Form1
+    Dim filename As String 'Current file name, kept between open and save
     Public Sub open()
         Dim fstream As IO.StreamReader
-        Dim filename As String
         Try
             ' fmainform must be assigned before open or save is called.
             With fmainform.odlgtextfile
@@ -37,7 +37,6 @@ Module Module1
         End Try
     End Sub
     Public Sub save()
-        Dim filename As String
         Dim fstream As IO.StreamWriter
         Try
             With fmainform.sfd1
