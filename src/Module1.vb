@@ -22,7 +22,7 @@ Module Module1
                     ' The title is set only after the read succeeds, so a failed load keeps the
                     ' old title. Directory plus "\" plus name gives the full path, e.g.
                     ' "C:\web\a.html" becomes "HTML 2K3  C:\web\a.html" with two spaces.
-                    fmainform.Text = "HTML 2K3 " & " " & IO.Path.GetDirectoryName(fmainform.odlgtextfile.FileName) & "\" & IO.Path.GetFileName(fmainform.odlgtextfile.FileName) 'alter the titlebar of the program
+                    fmainform.Text = "HTML 2K3  " & IO.Path.GetDirectoryName(.FileName) & "\" & IO.Path.GetFileName(.FileName) 'alter the titlebar of the program
                 End If
             End With
         Catch theError As Exception
